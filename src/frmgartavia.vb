@@ -1886,7 +1886,7 @@ Public Class frmgartavia
     Public Sub copyfile()
         Try
             ' CopyFile without overwrite throws when the target exists, which the catch reports.
-            My.Computer.FileSystem.CopyFile(imagelocation, Environment.GetFolderPath(Environment.SpecialFolder.Desktop) & "\" & imagelocation.Substring(imagelocation.LastIndexOf("\")))
+            My.Computer.FileSystem.CopyFile(imagelocation, Environment.GetFolderPath(Environment.SpecialFolder.Desktop) & "\" & imagelocation.Substring(imagelocation.LastIndexOf(IO.Path.DirectorySeparatorChar)))
         Catch
             MsgBox("The file already exists!", MsgBoxStyle.Exclamation, "")
         End Try

@@ -462,7 +462,6 @@ Partial Class frmgiftube
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.AutoSize = True
         Me.BackColor = System.Drawing.Color.Gray
         Me.ClientSize = New System.Drawing.Size(359, 171)
         Me.ContextMenuStrip = Me.ContextMenuStrip1

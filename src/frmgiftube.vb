@@ -138,18 +138,18 @@ Public Class frmgiftube
                     f.MdiParent = Me
                     f.windowcount = count
                     f.PictureBox1.ImageLocation = args(1).ToString
-                    ' The folder is everything before the last backslash. An argument with no
-                    ' backslash makes LastIndexOf return -1, Substring throws, and the catch
+                    ' The folder is everything before the last directory separator. An argument with no
+                    ' separator makes LastIndexOf return -1, Substring throws, and the catch
                     ' reports an unsupported file and closes.
-                    pictureFolder = args(1).ToString.Substring(0, args(1).ToString.LastIndexOf("\"))
-                    f.pictureFolder = args(1).ToString.Substring(0, args(1).ToString.LastIndexOf("\"))
+                    pictureFolder = args(1).ToString.Substring(0, args(1).ToString.LastIndexOf(IO.Path.DirectorySeparatorChar))
+                    f.pictureFolder = args(1).ToString.Substring(0, args(1).ToString.LastIndexOf(IO.Path.DirectorySeparatorChar))
 
                     ' Top level only. The folder is enumerated twice: once into the main list and
                     ' once into the child's list.
-                    For Each filee As String In My.Computer.FileSystem.GetFiles(args(1).ToString.Substring(0, args(1).ToString.LastIndexOf("\")), FileIO.SearchOption.SearchTopLevelOnly, "*.gif")
+                    For Each filee As String In My.Computer.FileSystem.GetFiles(args(1).ToString.Substring(0, args(1).ToString.LastIndexOf(IO.Path.DirectorySeparatorChar)), FileIO.SearchOption.SearchTopLevelOnly, "*.gif")
                         pictureFileList.Add(filee)
                     Next
-                    For Each filee As String In My.Computer.FileSystem.GetFiles(args(1).ToString.Substring(0, args(1).ToString.LastIndexOf("\")), FileIO.SearchOption.SearchTopLevelOnly, "*.gif")
+                    For Each filee As String In My.Computer.FileSystem.GetFiles(args(1).ToString.Substring(0, args(1).ToString.LastIndexOf(IO.Path.DirectorySeparatorChar)), FileIO.SearchOption.SearchTopLevelOnly, "*.gif")
                         f.pictureFileList.Add(filee)
                     Next
 
@@ -1364,8 +1364,8 @@ Public Class frmgiftube
             f.pt1029384756 = pt1029384756
             f.windowcount = count
             f.PictureBox1.ImageLocation = OpenFileDialog1.FileName.ToString
-            f.pictureFolder = f.PictureBox1.ImageLocation.Substring(0, f.PictureBox1.ImageLocation.LastIndexOf("\"))
-            For Each filee As String In My.Computer.FileSystem.GetFiles(f.PictureBox1.ImageLocation.Substring(0, f.PictureBox1.ImageLocation.LastIndexOf("\")), FileIO.SearchOption.SearchTopLevelOnly, "*.gif")
+            f.pictureFolder = f.PictureBox1.ImageLocation.Substring(0, f.PictureBox1.ImageLocation.LastIndexOf(IO.Path.DirectorySeparatorChar))
+            For Each filee As String In My.Computer.FileSystem.GetFiles(f.PictureBox1.ImageLocation.Substring(0, f.PictureBox1.ImageLocation.LastIndexOf(IO.Path.DirectorySeparatorChar)), FileIO.SearchOption.SearchTopLevelOnly, "*.gif")
                 f.pictureFileList.Add(filee)
             Next
 
@@ -1493,7 +1493,7 @@ Public Class frmgiftube
         End Try
     End Sub
     ''' <summary>
-    ''' The substring keeps its leading backslash. CopyFile does not overwrite, so an existing
+    ''' The substring keeps its leading separator. CopyFile does not overwrite, so an existing
     ''' desktop file throws, and every exception from the copy shows the same message.
     ''' </summary>
     Public Sub copyfile()
@@ -1501,7 +1501,7 @@ Public Class frmgiftube
             For Each f As frmblank In Me.MdiChildren
                 If f.Focused Then
                     Try
-                        My.Computer.FileSystem.CopyFile(f.filelocation, Environment.GetFolderPath(Environment.SpecialFolder.Desktop) & "\" & f.filelocation.Substring(f.filelocation.LastIndexOf("\")))
+                        My.Computer.FileSystem.CopyFile(f.filelocation, Environment.GetFolderPath(Environment.SpecialFolder.Desktop) & "\" & f.filelocation.Substring(f.filelocation.LastIndexOf(IO.Path.DirectorySeparatorChar)))
                     Catch ex As Exception
                         MsgBox("The file already exists!", MsgBoxStyle.Exclamation, "")
                     End Try

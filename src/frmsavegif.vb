@@ -11,7 +11,7 @@ Public Class frmsavegif
     Public interval As Integer
     Public speedvar As Integer
     Public directionvar As Integer
-    Public gifcomment As String
+    Public gifcomment As String = ""
     Public GifEncoder As New GifBitmapEncoder
     Public ReadOnly Property EncoderVersion As String
         Get

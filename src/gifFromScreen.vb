@@ -73,7 +73,7 @@ Friend Class gifFromScreen
     ''' </summary>
     Public Sub EncodeAnimatedGif(Path As String)
 
-        Dim AnimGenerator As New AnimatedGifEncoder
+        Dim AnimGenerator As New frmsavegif
 
         For Each bmp As Bitmap In ImageBuffer
             AnimGenerator.AddFrame(bmp)
@@ -85,7 +85,6 @@ Friend Class gifFromScreen
 
         Dim FS As New FileStream(Path, FileMode.Create)
         AnimGenerator.Save(FS)
-        FS.Flush()
         FS.Close()
 
     End Sub
