@@ -34,12 +34,12 @@ Public Module Harness
     End Function
 
     ''' <summary>
-    ''' A main window started as the program starts it, on a start file that says the
-    ''' registration dialog was dealt with and points at folder.
+    ''' The main window as the program starts it, its default instance, on a start file that says
+    ''' the registration dialog was dealt with and points at folder.
     ''' </summary>
     Public Function MainWindow(folder As String) As frmgiftube
         File.WriteAllText(StartFile(), "1:" & folder & ">**")
-        Dim main As New frmgiftube
+        Dim main As frmgiftube = TelmeVo.My.MyProject.Forms.frmgiftube
         main.Show()
         Pump(100)
         Return main
@@ -63,18 +63,27 @@ Public Module Harness
 
     ''' <summary>
     ''' Runs action and gives each modal window that it opens the next of answers (Cancel once
-    ''' they run out). Returns the message of each MsgBox, or the title of any other window.
+    ''' they run out): a DialogResult, or a Func(Of Form, Boolean) that is called on every tick
+    ''' until it returns True. Returns the message of each MsgBox, or the title of any other window.
     ''' </summary>
-    Public Function Answer(action As Action, ParamArray answers As DialogResult()) As List(Of String)
+    Public Function Answer(action As Action, ParamArray answers As Object()) As List(Of String)
         Dim seen As New List(Of String)
-        Dim handled As New HashSet(Of Form)
+        Dim pending As New Dictionary(Of Form, Object)
         Dim t As New Timer With {.Interval = 30}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If f.Modal AndAlso handled.Add(f) Then
+                                   If f.Modal AndAlso f.Visible AndAlso Not pending.ContainsKey(f) Then
                                        Dim message = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                                        seen.Add(If(message Is Nothing, f.Text, CStr(message.GetValue(f))))
-                                       f.DialogResult = If(seen.Count <= answers.Length, answers(seen.Count - 1), DialogResult.Cancel)
+                                       pending(f) = If(seen.Count <= answers.Length, answers(seen.Count - 1), DialogResult.Cancel)
+                                   End If
+                                   Dim reply As Object = Nothing
+                                   If Not pending.TryGetValue(f, reply) OrElse reply Is Nothing Then Continue For
+                                   If TypeOf reply Is DialogResult Then
+                                       pending(f) = Nothing
+                                       f.DialogResult = reply
+                                   ElseIf DirectCast(reply, Func(Of Form, Boolean))(f) Then
+                                       pending(f) = Nothing
                                    End If
                                Next
                            End Sub
