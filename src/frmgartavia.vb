@@ -1286,6 +1286,13 @@ Public Class frmgartavia
             ' pass.
             Image = img.Clone(New Rectangle(0, 0, img.Width, img.Height), PixelFormat.Format24bppRgb)
             DepthMap = img.Clone(New Rectangle(0, 0, img.Width, img.Height), PixelFormat.Format24bppRgb)
+            ' libgdiplus (Mono) returns Clone in the source's 32bpp format; there the 24bpp copy is
+            ' drawn instead. On Windows Clone has already converted and this is skipped.
+            If Image.PixelFormat <> PixelFormat.Format24bppRgb Then
+                Image = New Bitmap(img.Width, img.Height, PixelFormat.Format24bppRgb)
+                Graphics.FromImage(Image).DrawImage(img, 0, 0, img.Width, img.Height)
+                DepthMap = Image.Clone(New Rectangle(0, 0, img.Width, img.Height), PixelFormat.Format24bppRgb)
+            End If
 
 
             Dim nBytesPerPixel As Integer = CInt(3)
@@ -1304,10 +1311,12 @@ Public Class frmgartavia
 
             SyncLock Image
                 SyncLock DepthMap
-                    Me.b_CH2 = New Bitmap(DepthMap.Width, DepthMap.Height)
-                    Dim rectCH2 = New Rectangle(0, 0, DepthMap.Width, DepthMap.Height)
-                    Me.b_CH1 = New Bitmap(DepthMap.Width, DepthMap.Height)
-                    Dim rectCH1 = New Rectangle(0, 0, DepthMap.Width, DepthMap.Height)
+                    ' The loops below write up to 2 * nMaxDisplacement pixels past the last row, so both
+                    ' channel bitmaps get that many spare rows; only DepthMap.Height rows are drawn.
+                    Me.b_CH2 = New Bitmap(DepthMap.Width, DepthMap.Height + 2 * nMaxDisplacement)
+                    Dim rectCH2 = New Rectangle(0, 0, DepthMap.Width, DepthMap.Height + 2 * nMaxDisplacement)
+                    Me.b_CH1 = New Bitmap(DepthMap.Width, DepthMap.Height + 2 * nMaxDisplacement)
+                    Dim rectCH1 = New Rectangle(0, 0, DepthMap.Width, DepthMap.Height + 2 * nMaxDisplacement)
 
                     ' Hand-computed 24bpp stride, padded up to a multiple of 4 bytes: width 10
                     ' gives 30 bytes, rounded to 32. The offsets above depend on this matching the
@@ -1436,7 +1445,7 @@ Public Class frmgartavia
             Dim ch2 As Bitmap = Me.b_CH2
             ' Side-by-side output is twice the frame width: a 200x100 frame becomes 400x100, with
             ' CH2 on the left and CH1 on the right.
-            Dim combined As Bitmap = New Bitmap(ch2.Width * 2, ch2.Height)
+            Dim combined As Bitmap = New Bitmap(ch2.Width * 2, DepthMap.Height)
             Dim g As Graphics = Graphics.FromImage(combined)
             g.DrawImage(ch2, New Point(0, 0))
             g.DrawImage(ch, New Point(combined.Width \ 2, 0))
@@ -1585,7 +1594,10 @@ Public Class frmgartavia
                             img.SelectActiveFrame(dimension, i)
                             Dim img2 As New Bitmap(img)
                             ' Every frame is flipped, so the animation stays consistent.
-                            img2.RotateFlip(RotateFlipType.RotateNoneFlipX)
+                            ' A turn with the flip and a turn back give the same mirror; libgdiplus (Mono) leaves
+                            ' a drawn-on bitmap unchanged on a flip without a turn.
+                            img2.RotateFlip(RotateFlipType.Rotate90FlipY)
+                            img2.RotateFlip(RotateFlipType.Rotate270FlipNone)
                             BitMaps.Add(img2)
                         Next
                     End If
@@ -1611,7 +1623,9 @@ Public Class frmgartavia
                         For i = 0 To frameNum - 1
                             img.SelectActiveFrame(dimension, i)
                             Dim img2 As New Bitmap(img)
-                            img2.RotateFlip(RotateFlipType.RotateNoneFlipY)
+                            ' Same mirror as a plain vertical flip, which libgdiplus (Mono) ignores; see horizontalflip.
+                            img2.RotateFlip(RotateFlipType.Rotate90FlipX)
+                            img2.RotateFlip(RotateFlipType.Rotate270FlipNone)
                             BitMaps.Add(img2)
                         Next
                     End If
@@ -1898,6 +1912,9 @@ Public Class frmgartavia
             If rd0 <> "" Then
                 If key0 <> "" Then
                     If registered = 1 Then
+                        ' A lambda, so that under Mono (no WPF) only this block fails to load frmsavegif,
+                        ' not the whole of save2 on every F3.
+                        Call (Sub()
                         Dim sw As New frmsavegif()
                         sw.bitmaplist = BitMaps
                         sw.ImageCount = ImageCount
@@ -1907,6 +1924,7 @@ Public Class frmgartavia
                         sw.interval = Timer1.Interval
                         sw.speedvar = speedvar
                         sw.Show()
+                        End Sub)()
                     End If
                 End If
             End If
