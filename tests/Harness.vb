@@ -71,6 +71,10 @@ Public Module Harness
         Dim pending As New Dictionary(Of Form, Object)
         Dim t As New Timer With {.Interval = 30}
         AddHandler t.Tick, Sub()
+                               ' A dialog's window that closes may be shown again, and is answered again.
+                               For Each f As Form In pending.Keys.Where(Function(k) Not k.Visible).ToList()
+                                   pending.Remove(f)
+                               Next
                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                                    If f.Modal AndAlso f.Visible AndAlso Not pending.ContainsKey(f) Then
                                        Dim message = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)

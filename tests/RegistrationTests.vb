@@ -1,5 +1,6 @@
 ''' <summary>
-''' The registration dialog as the main window holds it: about (F1), Yes, then the dialog.
+''' The registration dialog as the main window holds it: about (F1), Yes, then the dialog; and
+''' about (F1) answered No.
 ''' </summary>
 Public Class RegistrationTests
 
@@ -27,13 +28,13 @@ Public Class RegistrationTests
                     End If
                     Return False
                 End Function
-            Dim texts = Answer(AddressOf main.about, DialogResult.Yes, dialog)
+            Dim texts = Answer(Sub() Press(main, Keys.F1), DialogResult.Yes, dialog)
             Assert.Contains("License Status: Unregistered (Freeware)", texts(0))
             Assert.False(wrongkey)
             Assert.False(emptyname)
             Assert.Equal("1:" & Desktop() & ">**", File.ReadAllLines(StartFile())(0))
 
-            texts = Answer(AddressOf main.about, DialogResult.No)
+            texts = Answer(Sub() Press(main, Keys.F1), DialogResult.No)
             Assert.Contains("Unregistered (Freeware)", Assert.Single(texts))
             Pump(100)
             Assert.Equal(0, main.registered)
