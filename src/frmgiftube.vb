@@ -517,7 +517,7 @@ Public Class frmgiftube
 
         ' Borderless lasts only while maximized. Once the window is Normal or minimized, the
         ' border returns on the next tick, which also ends fullscreen.
-        If Me.WindowState <> FormWindowState.Maximized Then
+        If Me.WindowState <> FormWindowState.Maximized AndAlso Me.FormBorderStyle <> FormBorderStyle.Sizable Then
             Me.FormBorderStyle = FormBorderStyle.Sizable
         End If
 
@@ -1793,8 +1793,7 @@ Public Class frmgiftube
         registration.keytouse = key0
         registration.serialtemp = rd0serial
         registration.securityvar = securityvar
-        ' pf receives FolderBrowserDialog1.SelectedPath, not pictureFolder.
-        registration.pf = FolderBrowserDialog1.SelectedPath
+        registration.pf = pictureFolder
         registration.fv = fv
         If key0 = registration.generatedkey AndAlso rd0 = registration.username AndAlso securityvar = 1 Then
             registered = 1

@@ -6,7 +6,8 @@ Public Class RegistrationTests
 
     <Fact>
     Public Sub WithoutTheMatchingKeyRegisterStaysDisabledAndCancelGoesOnUnregistered()
-        Dim main As frmgiftube = MainWindow(GifFolder(2))
+        Dim folder As String = GifFolder(2)
+        Dim main As frmgiftube = MainWindow(folder)
         Try
             Dim wrongkey, emptyname As Boolean
             Dim ticks As Integer = 0
@@ -32,7 +33,8 @@ Public Class RegistrationTests
             Assert.Contains("License Status: Unregistered (Freeware)", texts(0))
             Assert.False(wrongkey)
             Assert.False(emptyname)
-            Assert.Equal("1:" & Desktop() & ">**", File.ReadAllLines(StartFile())(0))
+            ' Cancel keeps the stored startup folder.
+            Assert.Equal("1:" & folder & ">**", File.ReadAllLines(StartFile())(0))
 
             texts = Answer(Sub() Press(main, Keys.F1), DialogResult.No)
             Assert.Contains("Unregistered (Freeware)", Assert.Single(texts))

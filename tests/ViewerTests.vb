@@ -340,9 +340,12 @@ Public Class ViewerTests
             Dim w = c.PictureBox1.Width
             Press(c, Keys.Oemplus)
             Assert.Equal({0, w}, {c.zv, c.PictureBox1.Width})
+            Dim size = main.Size
             main.ZoomControlZToolStripMenuItem.PerformClick()
-            Pump(100)
+            Pump(300)
             Assert.Equal(FormWindowState.Maximized, c.WindowState)
+            ' Timer1 ticks all the while; the main window keeps its size with the child's menu bar.
+            Assert.Equal(size, main.Size)
             w = c.PictureBox1.Width
             Press(c, Keys.Oemplus)
             Assert.Equal({1, CInt(w * 1.05)}, {c.zv, c.PictureBox1.Width})
