@@ -38,14 +38,26 @@ Friend Class ScreenCapture
     Private Shared Function GetCursorInfo(ByRef pci As CURSORINFO) As Boolean
     End Function
 
+    <DllImport("User32", SetLastError:=True, CharSet:=CharSet.Ansi, ExactSpelling:=True)>
+    Private Shared Function DestroyIcon(ByVal hIcon As IntPtr) As Boolean
+    End Function
+
+    ''' <summary>
+    ''' Frees a GDI bitmap handle, such as those that GetIconInfo and Bitmap.GetHbitmap create.
+    ''' </summary>
+    <DllImport("gdi32", SetLastError:=True, CharSet:=CharSet.Ansi, ExactSpelling:=True)>
+    Friend Shared Function DeleteObject(ByVal hObject As IntPtr) As Boolean
+    End Function
+
 
     ''' <summary>
     ''' Returns Nothing if anything throws, for example a zero width or height, which the Bitmap
     ''' constructor rejects.
     ''' </summary>
     Public Shared Function GetScreenShot(ShotLocation As Point, ShotSize As Size, IncludeCursor As Boolean) As Bitmap
+        Dim tmpBitmap As Bitmap = Nothing
         Try
-            Dim tmpBitmap As New Bitmap(ShotSize.Width, ShotSize.Height)
+            tmpBitmap = New Bitmap(ShotSize.Width, ShotSize.Height)
             Using g As Graphics = Graphics.FromImage(tmpBitmap)
                 g.CopyFromScreen(ShotLocation, New Point(0, 0), ShotSize)
             End Using
@@ -75,6 +87,8 @@ Friend Class ScreenCapture
             End If
             Return tmpBitmap
         Catch
+            ' The caller gets only Nothing, so a screenshot that failed half-way is freed here.
+            If tmpBitmap IsNot Nothing Then tmpBitmap.Dispose()
         End Try
 
     End Function
@@ -100,8 +114,14 @@ Friend Class ScreenCapture
                 Dim CursorImage As CursorImage
                 CursorImage.BMP = Icon.ToBitmap()
                 CursorImage.HotSpot = New Point(X, Y)
+                ' The wrapper icon owns neither the copied handle nor the two bitmaps that
+                ' GetIconInfo made, so all three are freed once the image is copied.
+                DeleteObject(CurIconInfo.hbmMask)
+                DeleteObject(CurIconInfo.hbmColor)
+                DestroyIcon(hIcon)
                 Return CursorImage
             End If
+            DestroyIcon(hIcon)
         End If
         ' An empty result has BMP set to Nothing, which the caller checks before drawing.
         Return New CursorImage()

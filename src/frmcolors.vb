@@ -90,6 +90,8 @@ Public Class frmcolors
 
                     ' Create a new bitmap with the same size as the original bitmap
                     Dim modifiedImage As New Bitmap(bmp)
+                    ' Only the recoloured copy is kept, so the frame's bitmap is freed here.
+                    bmp.Dispose()
 
                     'replace color quality, assign/lock
                     Dim ThisImage As New vb_Bitmap32(modifiedImage)

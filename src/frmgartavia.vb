@@ -1146,6 +1146,7 @@ Public Class frmgartavia
                             Dim g = Graphics.FromImage(trans2)
                             ' The bitmap is drawn onto itself through the inverting attributes.
                             g.DrawImage(trans2, rectangle, 0, 0, width, height, GraphicsUnit.Pixel, imgAttr)
+                            g.Dispose()
                             BitMaps.Add(trans2)
                         Next
                     End If
@@ -1199,6 +1200,7 @@ Public Class frmgartavia
                             Dim rectangle = New Rectangle(0, 0, width, height)
                             Dim g2 = Graphics.FromImage(trans2)
                             g2.DrawImage(trans2, rectangle, 0, 0, width, height, GraphicsUnit.Pixel, imgAttr)
+                            g2.Dispose()
                             BitMaps.Add(trans2)
                         Next
                     End If
@@ -1280,7 +1282,13 @@ Public Class frmgartavia
 
     Public Function GenerateStereoscopicBitmap(ByVal Image As Bitmap, ByVal DepthMap As Bitmap) As Bitmap
         Try
-            Dim img As New Bitmap(Image)
+            ' The loops below read and write up to 24 pixels past the frame's last row, so the copy
+            ' gets 2 * nMaxDisplacement = 24 spare rows, left black, which the 24bpp copies and the
+            ' channel bitmaps keep; only the frame's own rows are processed and drawn.
+            Dim img As New Bitmap(Image.Width, Image.Height + 24)
+            Using gframe As Graphics = Graphics.FromImage(img)
+                gframe.DrawImage(Image, 0, 0, Image.Width, Image.Height)
+            End Using
             ' Both parameters are replaced with 24bpp clones of the first argument, so the depth
             ' map is always the frame itself. The size and format checks below therefore always
             ' pass.
@@ -1311,12 +1319,10 @@ Public Class frmgartavia
 
             SyncLock Image
                 SyncLock DepthMap
-                    ' The loops below write up to 2 * nMaxDisplacement pixels past the last row, so both
-                    ' channel bitmaps get that many spare rows; only DepthMap.Height rows are drawn.
-                    Me.b_CH2 = New Bitmap(DepthMap.Width, DepthMap.Height + 2 * nMaxDisplacement)
-                    Dim rectCH2 = New Rectangle(0, 0, DepthMap.Width, DepthMap.Height + 2 * nMaxDisplacement)
-                    Me.b_CH1 = New Bitmap(DepthMap.Width, DepthMap.Height + 2 * nMaxDisplacement)
-                    Dim rectCH1 = New Rectangle(0, 0, DepthMap.Width, DepthMap.Height + 2 * nMaxDisplacement)
+                    Me.b_CH2 = New Bitmap(DepthMap.Width, DepthMap.Height)
+                    Dim rectCH2 = New Rectangle(0, 0, DepthMap.Width, DepthMap.Height)
+                    Me.b_CH1 = New Bitmap(DepthMap.Width, DepthMap.Height)
+                    Dim rectCH1 = New Rectangle(0, 0, DepthMap.Width, DepthMap.Height)
 
                     ' Hand-computed 24bpp stride, padded up to a multiple of 4 bytes: width 10
                     ' gives 30 bytes, rounded to 32. The offsets above depend on this matching the
@@ -1343,10 +1349,11 @@ Public Class frmgartavia
                     lckCH1Data = Me.b_CH1.LockBits(rectCH1, ImageLockMode.ReadWrite, PixelFormat.Format24bppRgb)
 
                     Dim npDisplacement As Integer
-                    For y As Integer = 0 To DepthMap.Height - 1
-                        ' Byte offsets into the locked buffers. ptSrcCH2 starts near the end of
-                        ' row y and moves left one pixel per x; ptSrcCH1 starts at the row start
-                        ' plus the maximum displacement and moves right.
+                    For y As Integer = 0 To DepthMap.Height - 2 * nMaxDisplacement - 1
+                        ' Byte offsets into the locked buffers. ptSrcCH2 starts the maximum
+                        ' displacement past the end of row y and moves left one pixel per x;
+                        ' ptSrcCH1 starts at the row start plus the maximum displacement and moves
+                        ' right. On the last row both run into the spare rows.
                         Dim ptSrcCH2 As IntPtr = (y + 1) * nStride + nMaxDisplacement * 3 - 3
 
                         Dim ptSrcCH1 As IntPtr = y * nStride + nMaxDisplacement * 3
@@ -1445,7 +1452,7 @@ Public Class frmgartavia
             Dim ch2 As Bitmap = Me.b_CH2
             ' Side-by-side output is twice the frame width: a 200x100 frame becomes 400x100, with
             ' CH2 on the left and CH1 on the right.
-            Dim combined As Bitmap = New Bitmap(ch2.Width * 2, DepthMap.Height)
+            Dim combined As Bitmap = New Bitmap(ch2.Width * 2, DepthMap.Height - 2 * nMaxDisplacement)
             Dim g As Graphics = Graphics.FromImage(combined)
             g.DrawImage(ch2, New Point(0, 0))
             g.DrawImage(ch, New Point(combined.Width \ 2, 0))
@@ -2153,6 +2160,7 @@ Public Class frmgartavia
             ' repaint of the PictureBox.
             Dim g As Graphics = pb.CreateGraphics()
             g.DrawRectangle(Me._CropPen, Me.CropX, Me.CropY, Me.CropX2 - Me.CropX, Me.CropY2 - Me.CropY)
+            g.Dispose()
         End Sub
     End Class
 

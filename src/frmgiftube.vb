@@ -104,9 +104,8 @@ Public Class frmgiftube
             ' GetCommandLineArgs puts the executable at element 0, so a count of 2 means exactly
             ' one argument.
             Dim args As String() = Environment.GetCommandLineArgs
-            ' The extension test is case-sensitive: "x.GIF" does not match, and start-up falls
-            ' through to the folder logic.
-            If args.Count = 2 AndAlso Path.GetExtension(args(1).ToString) = ".gif" Then
+            ' The extension test ignores case, so "x.GIF" opens as well.
+            If args.Count = 2 AndAlso Path.GetExtension(args(1).ToString).ToLower = ".gif" Then
                 Me.Enabled = True
                 ' Passing through Minimized forces a state change even when the window was already
                 ' Normal.
@@ -780,13 +779,14 @@ Public Class frmgiftube
                     pictureFolder = FolderBrowserDialog1.SelectedPath
                     Try
                         ' This branch clears first, so a failing search leaves an empty or partial
-                        ' list.
+                        ' list, and the message below tells of it.
                         pictureFileList.Clear()
                         For Each filee As String In My.Computer.FileSystem.GetFiles(pictureFolder, FileIO.SearchOption.SearchTopLevelOnly, "*.gif")
                             pictureFileList.Add(filee)
                             ec = 1
                         Next
                     Catch ex As Exception
+                        MsgBox("The selected folder cannot be read! Please choose a different folder.", MsgBoxStyle.Exclamation, "")
 
                     End Try
                     If Me.MdiChildren.Count <> Nothing Then

@@ -62,8 +62,11 @@ Public Class frmrecordgif
         Button1.Enabled = False
 
 
-        ' A filecount of 3 gives recording3.gif. It resets to 1 on Load, and FileMode.Create
-        ' overwrites an existing file of that name.
+        ' A filecount of 3 gives recording3.gif. It resets to 1 on Load, so names already on the
+        ' Desktop are skipped, and an earlier recording is never overwritten.
+        Do While File.Exists(Environment.GetFolderPath(Environment.SpecialFolder.Desktop) + "\recording" + CStr(filecount) + ".gif")
+            filecount += 1
+        Loop
         GIF.EncodeAnimatedGif(Environment.GetFolderPath(Environment.SpecialFolder.Desktop) + "\recording" + CStr(filecount) + ".gif")
         filecount += 1
 

@@ -61,7 +61,10 @@ Public Class frmsavegif
             End If
             ' If the dialog returns a full path, Path.Combine keeps that path and ignores the
             ' Desktop folder.
-            Save(New FileStream(System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Desktop), SaveFileDialog1.FileName.ToString), FileMode.Create))
+            ' Using closes the file even when Save throws.
+            Using fs As New FileStream(System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Desktop), SaveFileDialog1.FileName.ToString), FileMode.Create)
+                Save(fs)
+            End Using
             filecount += 1
         Else
             Close()
@@ -76,7 +79,10 @@ Public Class frmsavegif
 
         If Frame Is Nothing = False Then
             If Frame.Width <> Nothing And Frame.Height <> Nothing Then
-                Dim BmpSource As BitmapSource = System.Windows.Interop.Imaging.CreateBitmapSourceFromHBitmap(Frame.GetHbitmap, IntPtr.Zero, Int32Rect.Empty, BitmapSizeOptions.FromEmptyOptions())
+                ' The BitmapSource copies the pixels, so the GDI handle is deleted right after.
+                Dim hBitmap As IntPtr = Frame.GetHbitmap
+                Dim BmpSource As BitmapSource = System.Windows.Interop.Imaging.CreateBitmapSourceFromHBitmap(hBitmap, IntPtr.Zero, Int32Rect.Empty, BitmapSizeOptions.FromEmptyOptions())
+                ScreenCapture.DeleteObject(hBitmap)
                 GifEncoder.Frames.Add(BitmapFrame.Create(BmpSource))
             Else
                 Throw New ArgumentException("Argument frame bitmap size cannot be zero.")
@@ -137,8 +143,13 @@ Public Class frmsavegif
                     Else : MetadataSubstring = Value
                     End If
                     Dim MetadataAsciiByte As Byte() = Encoding.UTF7.GetBytes(MetadataSubstring)
-                    ' The length byte counts encoded bytes, not characters. CByte throws if that
-                    ' count is above 255.
+                    ' The length byte counts encoded bytes, not characters, and UTF-7 spends
+                    ' several on a '+' or a non-ASCII letter, so the text is cut further until
+                    ' they fit in 255.
+                    Do While MetadataAsciiByte.Length > 255
+                        MetadataSubstring = MetadataSubstring.Substring(0, MetadataSubstring.Length - 1)
+                        MetadataAsciiByte = Encoding.UTF7.GetBytes(MetadataSubstring)
+                    Loop
                     Dim MetadataByte As Byte() = {&H21, &HFE, CByte(MetadataAsciiByte.Length)}
 
                     ' The trailing 00 ends the comment block.

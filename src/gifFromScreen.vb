@@ -60,7 +60,8 @@ Friend Class gifFromScreen
 
         Try
             For Each bmp As Bitmap In ImageBuffer
-                bmp.Dispose()
+                ' A failed capture left Nothing here; the frames after it are freed all the same.
+                If bmp IsNot Nothing Then bmp.Dispose()
             Next
         Catch
         End Try
@@ -83,9 +84,10 @@ Friend Class gifFromScreen
         AnimGenerator.MetadataString = Me.MetadataComment
         AnimGenerator.Repeat = Me.Repeat
 
-        Dim FS As New FileStream(Path, FileMode.Create)
-        AnimGenerator.Save(FS)
-        FS.Close()
+        ' Using closes the file even when Save throws, for example on an empty buffer.
+        Using FS As New FileStream(Path, FileMode.Create)
+            AnimGenerator.Save(FS)
+        End Using
 
     End Sub
 
@@ -99,9 +101,11 @@ Friend Class gifFromScreen
     Protected Overridable Sub Dispose(disposing As Boolean)
         If Not disposedValue Then
             If disposing Then
+                ' Disposing the timer stops it, so a capture still running adds nothing more.
+                CaptureTimer.Dispose()
                 Try
                     For Each bmp As Bitmap In ImageBuffer
-                        bmp.Dispose()
+                        If bmp IsNot Nothing Then bmp.Dispose()
                     Next
                 Catch
                 End Try

@@ -181,6 +181,9 @@ Public Class EditorTests
             Frames(ed, Frame(Color.Gray, 40, 20), Frame(Color.Red, 40, 20), Frame(Color.Blue, 40, 20))
             Assert.Equal(1, Filter(ed, Keys.D6).Count)
             Assert.Equal({New Size(80, 20), New Size(80, 20), New Size(80, 20)}, ed.BitMaps.Select(Function(b) b.Size))
+            ' A gray frame gives only grays; a colour could only come from past the frame's end.
+            Dim gray As Bitmap = ed.BitMaps(0)
+            Assert.All(Enumerable.Range(0, 80 * 20).Select(Function(i) gray.GetPixel(i Mod 80, i \ 80)), Sub(p) Assert.True(p.R = p.G AndAlso p.G = p.B))
             Assert.Contains("Filter: Stereoscopic ~", ed.Text)
         Finally
             CloseAll()

@@ -18,4 +18,19 @@ Public Class RecorderTests
             Assert.Equal(0, gif.BufferCount)
         End Using
     End Sub
+
+    ''' <summary>
+    ''' Stop names the recording after the first number not yet on the Desktop. The encoding that
+    ''' follows fails here, with no WPF and no frames.
+    ''' </summary>
+    <Fact>
+    Public Sub StopKeepsAnEarlierRecordingAndTakesTheNextNumber()
+        Dim earlier As String = Path.Combine(Desktop(), "recording1.gif")
+        File.WriteAllText(earlier, "earlier")
+        Using rec As New frmrecordgif
+            Record.Exception(Sub() GetType(frmrecordgif).GetMethod("Button2_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(rec, {rec, EventArgs.Empty}))
+            Assert.Equal(2, rec.filecount)
+            Assert.Equal("earlier", File.ReadAllText(earlier))
+        End Using
+    End Sub
 End Class
