@@ -220,7 +220,7 @@ Public Class frmblank
         End If
     End Sub
 
-    Private Sub frmGARTAVIA_MouseClick(sender As Object, e As MouseEventArgs) Handles PictureBox1.MouseClick
+    Private Sub PictureBox1_MouseClick(sender As Object, e As MouseEventArgs) Handles PictureBox1.MouseClick
         If e.Button = Windows.Forms.MouseButtons.Right Then
             'Nothing here
         ElseIf e.Button = Windows.Forms.MouseButtons.Left Then
@@ -242,7 +242,7 @@ Public Class frmblank
         End If
     End Sub
 
-    Private Sub frmGARTAVIA_DoubleClick(sender As Object, e As MouseEventArgs) Handles PictureBox1.DoubleClick
+    Private Sub PictureBox1_DoubleClick(sender As Object, e As MouseEventArgs) Handles PictureBox1.DoubleClick
         Try
             If e.Button = Windows.Forms.MouseButtons.Right Then
                 'Nothing here
@@ -344,7 +344,7 @@ Public Class frmblank
         PictureBox1.Cursor = Cursors.Hand
     End Sub
 
-    Private Sub frmGARTAVIA_Closing(sender As Object, e As CancelEventArgs) Handles Me.Closing
+    Private Sub frmblank_Closing(sender As Object, e As CancelEventArgs) Handles Me.Closing
         ' This restores the cursor on close. WindowChange also shows it.
         Cursor.Show()
     End Sub

@@ -234,7 +234,7 @@ Public Class frmcolors
         picToColor4.BackColor = Color.Black
     End Sub
 
-    Private Sub RandomToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RandomOutputToolStripMenuItem.Click
+    Private Sub RandomOutputToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RandomOutputToolStripMenuItem.Click
         picToColor0.BackColor = Color.FromArgb(g0.Next(0, 256), g0.Next(0, 256), g0.Next(0, 256))
         picToColor1.BackColor = Color.FromArgb(g0.Next(0, 256), g0.Next(0, 256), g0.Next(0, 256))
         picToColor2.BackColor = Color.FromArgb(g0.Next(0, 256), g0.Next(0, 256), g0.Next(0, 256))

@@ -104,7 +104,7 @@ Public Class frmgartavia
     Private X0, Y0, X1, Y1 As Integer
     Private SelectedRect As Rectangle
 
-    Private Sub frmblank_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmgartavia_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         variable = version
         If pt1029384756 <> "" Then
             If rd0 <> "" Then
@@ -355,7 +355,7 @@ Public Class frmgartavia
         NextPicLeft()
     End Sub
 
-    Private Sub SlideshowEnterToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StartstopSlideshowEnterToolStripMenuItem.Click
+    Private Sub StartstopSlideshowEnterToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StartstopSlideshowEnterToolStripMenuItem.Click
         If Timer2.Enabled = False Then
             Timer2.Enabled = True
         Else
@@ -725,7 +725,7 @@ Public Class frmgartavia
         Me.BackColor = Color.FromArgb(g0.Next(0, 256), g0.Next(0, 256), g0.Next(0, 256))
     End Sub
 
-    Private Sub SaveAsGifFileToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GifscreencapturetoolToolStripMenuItem.Click
+    Private Sub GifscreencapturetoolToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GifscreencapturetoolToolStripMenuItem.Click
         save()
     End Sub
 
@@ -992,7 +992,7 @@ Public Class frmgartavia
     End Sub
 
 
-    Private Sub Alpha9ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles StaticToolStripMenuItem.Click
+    Private Sub StaticToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles StaticToolStripMenuItem.Click
         staticfilter()
     End Sub
 

@@ -676,7 +676,7 @@ Public Class frmgiftube
     ''' <summary>
     ''' Adds four children (0 To 3) and retiles after each one.
     ''' </summary>
-    Private Sub ToolStripMenuItem2_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem2a.Click
+    Private Sub ToolStripMenuItem2a_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem2a.Click
         If pictureFileList.Count <> 0 Then
             For i As Integer = 0 To 3
                 Dim f As New frmblank
@@ -708,7 +708,7 @@ Public Class frmgiftube
     ''' Clear all: closes every child and resets colour, selector, window counter and the group
     ''' slideshow.
     ''' </summary>
-    Private Sub ToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem7a.Click
+    Private Sub ToolStripMenuItem7a_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem7a.Click
         For Each ChildForm As Form In Me.MdiChildren
             ChildForm.Close()
         Next
@@ -726,7 +726,7 @@ Public Class frmgiftube
         Timer2.Enabled = False
         ToolStripMenuItem10a.Text = "[]"
     End Sub
-    Private Sub ToolStripMenuItem7_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem3a.Click
+    Private Sub ToolStripMenuItem3a_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem3a.Click
         If Me.MdiChildren.Count <> Nothing AndAlso pictureFileList.Count <> 0 Then
             For Each f As frmblank In Me.MdiChildren
                 f.MdiParent = Me
@@ -744,7 +744,7 @@ Public Class frmgiftube
             Next
         End If
     End Sub
-    Private Sub ToolStripMenuItem8_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem4a.Click
+    Private Sub ToolStripMenuItem4a_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem4a.Click
         FolderBrowserDialog1.SelectedPath = pictureFolder
         If FolderBrowserDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
             Select Case MsgBox("Include all subdirectories?", MsgBoxStyle.YesNoCancel, "")
@@ -931,7 +931,7 @@ Public Class frmgiftube
     ''' cv becomes 1 only when children exist; with none, every click resets it to 0. Each child's
     ''' cv is flipped separately, so a child's cv can differ from the parent's.
     ''' </summary>
-    Private Sub ToolStripMenuItem10_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem6a.Click
+    Private Sub ToolStripMenuItem6a_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem6a.Click
         If cv = 0 AndAlso Me.MdiChildren.Count <> Nothing Then
             cv = 1
         Else
@@ -1100,7 +1100,7 @@ Public Class frmgiftube
     ''' Starts at one second per child, e.g. 5 windows give 5000 ms. With no children it only stops
     ''' the timer and clears the check.
     ''' </summary>
-    Private Sub ToolStripMenuItem12_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem10a.Click
+    Private Sub ToolStripMenuItem10a_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem10a.Click
         If Timer2.Enabled = False AndAlso Me.MdiChildren.Count <> Nothing Then
             Timer2.Interval = Me.MdiChildren.Count * 1000
             Timer2.Enabled = True
@@ -1116,7 +1116,7 @@ Public Class frmgiftube
     Private Sub LocateGifInSpecificFolderinsertToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles LocateGifInSpecificFolderinsertToolStripMenuItem.Click
         openlocation()
     End Sub
-    Private Sub ToolStripMenuItem4_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem9a.Click
+    Private Sub ToolStripMenuItem9a_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem9a.Click
         Dim fg As New frmgartavia
         fg.basepath = pictureFolder
         If cv = 1 Then
@@ -1131,7 +1131,7 @@ Public Class frmgiftube
     Private Sub SendcopyoffiletodesktopToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles SendcopyoffiletodesktopToolStripMenuItem1.Click
         copyfile()
     End Sub
-    Private Sub ToolStripMenuItem5_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem8a.Click
+    Private Sub ToolStripMenuItem8a_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem8a.Click
         Dim fg As New frmgartavia
         fg.FolderBrowserDialog1.SelectedPath = pictureFolder
         If cv = 1 Then
@@ -1351,7 +1351,7 @@ Public Class frmgiftube
     ''' Opens the chosen GIF in a new child, whose list holds the top-level GIFs of that file's
     ''' folder.
     ''' </summary>
-    Private Sub ToolStripMenuItem6_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem11a.Click
+    Private Sub ToolStripMenuItem11a_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem11a.Click
         OpenFileDialog1.Title = "Open"
         OpenFileDialog1.InitialDirectory = pictureFolder
         OpenFileDialog1.Filter = "gif files (*.gif)|*.gif"
@@ -1412,10 +1412,9 @@ Public Class frmgiftube
     End Sub
 
     ''' <summary>
-    ''' Bound to ClientSizeChanged despite its name. Retiles on each size change while the focused
-    ''' child is Normal.
+    ''' Retiles on each size change while the focused child is Normal.
     ''' </summary>
-    Private Sub frmgiftube_ResizeEnd(sender As Object, e As EventArgs) Handles MyBase.ClientSizeChanged
+    Private Sub frmgiftube_ClientSizeChanged(sender As Object, e As EventArgs) Handles MyBase.ClientSizeChanged
         For Each f As frmblank In Me.MdiChildren
             If f.Focused AndAlso f.WindowState = FormWindowState.Normal Then
                 ToolStripMenuItem5a.PerformClick()

@@ -19,12 +19,12 @@ Public Class frmrecordgif
     Dim GIF As gifFromScreen = New gifFromScreen
     Public filecount As Integer = 1
 
-    Private Sub frmsavegif_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmrecordgif_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         filecount = 1
 
     End Sub
 
-    Private Sub Form1_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
+    Private Sub frmrecordgif_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
 
         ' Clearing the Shared rectangle makes the next opened window start with Record disabled
         ' until a new area is chosen.

@@ -22,7 +22,7 @@ Public Class frmsavegif
         InitializeComponent()
     End Sub
 
-    Private Sub frmsave2_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmsavegif_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         If interval = 30 AndAlso speedvar = 0 Then
             FrameRate = 100
         ElseIf interval = 1 AndAlso speedvar >= 1 Then
