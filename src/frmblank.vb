@@ -66,9 +66,9 @@ Public Class frmblank
     Private Sub frmblank_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             ' An empty list throws here, and the Catch then skips the timer setup, Show and Focus.
-            selectedfile = pictureFileList.IndexOf((pictureFileList.Item(selection)))
-            totalfilecount = CInt(pictureFileList.Count.ToString)
-            filelocation = pictureFileList.Item(selection).ToString
+            selectedfile = pictureFileList.IndexOf(pictureFileList.Item(selection))
+            totalfilecount = pictureFileList.Count
+            filelocation = pictureFileList.Item(selection)
             If loading = 0 Then
                 Timer1.Interval = 1
                 Timer2.Interval = 500
@@ -146,11 +146,11 @@ Public Class frmblank
                 If pictureFileList.Count <> 0 Then
                     ' While Timer2 is stopped, the title reports an interval of 0. While it runs,
                     ' Interval/1000 is shown, so 1500 reads as 1.5 sec.
-                    Me.Text = "[" & CType(selectedfile + 1, String) & "/" & CType(totalfilecount, String) & "]" & " ~ " & filelocation & " ~ Window #" & CType(windowcount, String) & " ~ " & "Zoom: " & CType(zv, String) & "x" & " ~ Interval: 0 sec."
+                    Me.Text = "[" & (selectedfile + 1) & "/" & totalfilecount & "]" & " ~ " & filelocation & " ~ Window #" & windowcount & " ~ " & "Zoom: " & zv & "x" & " ~ Interval: 0 sec."
                 End If
             ElseIf Timer2.Enabled = True Then
                 If pictureFileList.Count <> 0 Then
-                    Me.Text = "[" & CType(selectedfile + 1, String) & "/" & CType(totalfilecount, String) & "]" & " ~ " & filelocation & " ~ Window #" & CType(windowcount, String) & " ~ " & "Zoom: " & CType(zv, String) & "x" & " ~ Interval: " & CType(Timer2.Interval / 1000, String) & " sec."
+                    Me.Text = "[" & (selectedfile + 1) & "/" & totalfilecount & "]" & " ~ " & filelocation & " ~ Window #" & windowcount & " ~ " & "Zoom: " & zv & "x" & " ~ Interval: " & Timer2.Interval / 1000 & " sec."
                 End If
             End If
         Catch
@@ -454,15 +454,15 @@ Public Class frmblank
                     End If
                     ' IndexOf returns the first match, so with duplicate paths the selection lands
                     ' on the first copy.
-                    selection = pictureFileList.IndexOf((pictureFileList.Item(rn000)))
+                    selection = pictureFileList.IndexOf(pictureFileList.Item(rn000))
                     PictureBox1.Load(pictureFileList(selection))
                 End If
             End If
             ' With an empty list, Item throws here, and the empty Catch leaves the previous title
             ' fields in place.
-            selectedfile = pictureFileList.IndexOf((pictureFileList.Item(selection)))
-            totalfilecount = CInt(pictureFileList.Count.ToString)
-            filelocation = pictureFileList.Item(selection).ToString
+            selectedfile = pictureFileList.IndexOf(pictureFileList.Item(selection))
+            totalfilecount = pictureFileList.Count
+            filelocation = pictureFileList.Item(selection)
         Catch
         End Try
     End Sub
@@ -487,9 +487,9 @@ Public Class frmblank
                 End If
                 selection = l1
             End If
-            selectedfile = pictureFileList.IndexOf((pictureFileList.Item(selection)))
-            totalfilecount = CInt(pictureFileList.Count.ToString)
-            filelocation = pictureFileList.Item(selection).ToString
+            selectedfile = pictureFileList.IndexOf(pictureFileList.Item(selection))
+            totalfilecount = pictureFileList.Count
+            filelocation = pictureFileList.Item(selection)
         Catch
         End Try
     End Sub
@@ -512,9 +512,9 @@ Public Class frmblank
                 End If
                 selection = l1
             End If
-            selectedfile = pictureFileList.IndexOf((pictureFileList.Item(selection)))
-            totalfilecount = CInt(pictureFileList.Count.ToString)
-            filelocation = pictureFileList.Item(selection).ToString
+            selectedfile = pictureFileList.IndexOf(pictureFileList.Item(selection))
+            totalfilecount = pictureFileList.Count
+            filelocation = pictureFileList.Item(selection)
         Catch
         End Try
     End Sub

@@ -52,7 +52,7 @@ Public Class frmcolors
                 ' Images that report no frames add nothing to the list.
                 If numFrames < 1 Then Continue For
 
-                For i = 0 To numFrames - 1 Step +1
+                For i = 0 To numFrames - 1
                     bmpGIF.SelectActiveFrame(fd0, i)
                     ' This takes a separate bitmap of the active frame before it is recoloured.
                     bmpImage = New Bitmap(bmpGIF)
@@ -84,14 +84,10 @@ Public Class frmcolors
                         toBlue(i1) = toColors(i1).BackColor.B
                     Next
 
-                    ' Get the bitmap of the current frame
-                    Dim bmp As Bitmap
-                    bmp = bmpImage
-
                     ' Create a new bitmap with the same size as the original bitmap
-                    Dim modifiedImage As New Bitmap(bmp)
+                    Dim modifiedImage As New Bitmap(bmpImage)
                     ' Only the recoloured copy is kept, so the frame's bitmap is freed here.
-                    bmp.Dispose()
+                    bmpImage.Dispose()
 
                     'replace color quality, assign/lock
                     Dim ThisImage As New vb_Bitmap32(modifiedImage)
@@ -149,7 +145,7 @@ Public Class frmcolors
         ' The recoloured frames were appended after the originals, so dropping the front of the
         ' list leaves only the new ones. Count / 2 is a Double rounded back to Integer: two
         ' one-frame images give a Count of 4 and remove 2.
-        BitMaps.RemoveRange(0, ((BitMaps.Count / 2)))
+        BitMaps.RemoveRange(0, BitMaps.Count / 2)
 
         ' This is set only after the list has been replaced. Closing the form any other way leaves
         ' it at 0.

@@ -1139,7 +1139,7 @@ Public Class frmgartavia
                             cm.Matrix40 = 1
                             cm.Matrix41 = 1
                             cm.Matrix42 = 1
-                            imgAttr.SetColorMatrix(CType(cm, ColorMatrix))
+                            imgAttr.SetColorMatrix(cm)
                             Dim width = trans2.Width
                             Dim height = trans2.Height
                             Dim rectangle = New Rectangle(0, 0, width, height)
@@ -1194,7 +1194,7 @@ Public Class frmgartavia
                             cm.Matrix40 = 1
                             cm.Matrix41 = 1
                             cm.Matrix42 = 1
-                            imgAttr.SetColorMatrix(CType(cm, ColorMatrix))
+                            imgAttr.SetColorMatrix(cm)
                             Dim width = trans2.Width
                             Dim height = trans2.Height
                             Dim rectangle = New Rectangle(0, 0, width, height)
@@ -1285,7 +1285,7 @@ Public Class frmgartavia
             ' The loops below read and write up to 24 pixels past the frame's last row, so the copy
             ' gets 2 * nMaxDisplacement = 24 spare rows, left black, which the 24bpp copies and the
             ' channel bitmaps keep; only the frame's own rows are processed and drawn.
-            Dim img As New Bitmap(Image.Width, Image.Height + 24)
+            Dim img As New Bitmap(Image.Width, Image.Height + 2 * i_maxDisplacement)
             Using gframe As Graphics = Graphics.FromImage(img)
                 gframe.DrawImage(Image, 0, 0, Image.Width, Image.Height)
             End Using
@@ -1303,12 +1303,12 @@ Public Class frmgartavia
             End If
 
 
-            Dim nBytesPerPixel As Integer = CInt(3)
-            Dim nMaxDisplacement As Integer = CInt(12)
-            Dim nChannels As Integer = CInt(3)
-            Dim nChannelCH1 As Integer = CInt(3)
-            Dim nChannelCH2 As Integer = CInt(3)
-            Dim nChannelDepth As Integer = CInt(3)
+            Dim nBytesPerPixel As Integer = 3
+            Dim nMaxDisplacement As Integer = i_maxDisplacement
+            Dim nChannels As Integer = 3
+            Dim nChannelCH1 As Integer = 3
+            Dim nChannelCH2 As Integer = 3
+            Dim nChannelDepth As Integer = 3
 
             If Image.Width <> DepthMap.Width OrElse Image.Height <> DepthMap.Height Then
                 Throw New ArgumentException("Size of Image and DepthMap are not same.")
@@ -1448,14 +1448,12 @@ Public Class frmgartavia
                     Me.b_CH1.UnlockBits(lckCH1Data)
                 End SyncLock
             End SyncLock
-            Dim ch As Bitmap = Me.b_CH1
-            Dim ch2 As Bitmap = Me.b_CH2
             ' Side-by-side output is twice the frame width: a 200x100 frame becomes 400x100, with
             ' CH2 on the left and CH1 on the right.
-            Dim combined As Bitmap = New Bitmap(ch2.Width * 2, DepthMap.Height - 2 * nMaxDisplacement)
+            Dim combined As Bitmap = New Bitmap(Me.b_CH2.Width * 2, DepthMap.Height - 2 * nMaxDisplacement)
             Dim g As Graphics = Graphics.FromImage(combined)
-            g.DrawImage(ch2, New Point(0, 0))
-            g.DrawImage(ch, New Point(combined.Width \ 2, 0))
+            g.DrawImage(Me.b_CH2, New Point(0, 0))
+            g.DrawImage(Me.b_CH1, New Point(combined.Width \ 2, 0))
 
             Me.sresult = New Bitmap(combined)
             ' Stereoscopic reads templist rather than the return value. Each successful call
@@ -1898,8 +1896,7 @@ Public Class frmgartavia
             ' Quotes keep paths with spaces intact; explorer opens the folder with the file
             ' selected. TopMost is cleared first so the Explorer window is not left behind this
             ' form.
-            Dim argument As String = "/select,""" + imagelocation + """"
-            Process.Start("explorer.exe", argument)
+            Process.Start("explorer.exe", "/select,""" + imagelocation + """")
         Catch
         End Try
     End Sub
@@ -2077,8 +2074,7 @@ Public Class frmgartavia
     Private Function MakeRectangle(ByVal x0 As Integer, ByVal y0 As Integer, ByVal x1 As Integer, ByVal y1 As Integer) As Rectangle
         ' Normalizes any drag direction: (50, 80) to (10, 20) gives x 10, y 20, width 40, height
         ' 60.
-        Dim r As New Rectangle(Math.Min(x0, x1), Math.Min(y0, y1), Math.Abs(x0 - x1), Math.Abs(y0 - y1))
-        Return r
+        Return New Rectangle(Math.Min(x0, x1), Math.Min(y0, y1), Math.Abs(x0 - x1), Math.Abs(y0 - y1))
     End Function
 
     Public Sub pauseplay()
@@ -2143,7 +2139,7 @@ Public Class frmgartavia
             Try
                 ' A zero width or height makes the Bitmap constructor throw. The empty catch then
                 ' falls through, and the function returns Nothing.
-                Dim CroppedImage As New Bitmap(Convert.ToInt32(selectedRect.Width), Convert.ToInt32(selectedRect.Height))
+                Dim CroppedImage As New Bitmap(selectedRect.Width, selectedRect.Height)
                 Dim CroppedImageGraphic As Graphics = Graphics.FromImage(CroppedImage)
                 ' Copies the selectedRect region of the source frame to (0, 0), so the result is
                 ' exactly the selection size.

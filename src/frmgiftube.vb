@@ -105,7 +105,7 @@ Public Class frmgiftube
             ' one argument.
             Dim args As String() = Environment.GetCommandLineArgs
             ' The extension test ignores case, so "x.GIF" opens as well.
-            If args.Count = 2 AndAlso Path.GetExtension(args(1).ToString).ToLower = ".gif" Then
+            If args.Count = 2 AndAlso Path.GetExtension(args(1)).ToLower = ".gif" Then
                 Me.Enabled = True
                 ' Passing through Minimized forces a state change even when the window was already
                 ' Normal.
@@ -136,19 +136,19 @@ Public Class frmgiftube
                     Dim f As New frmblank
                     f.MdiParent = Me
                     f.windowcount = count
-                    f.PictureBox1.ImageLocation = args(1).ToString
+                    f.PictureBox1.ImageLocation = args(1)
                     ' The folder is everything before the last directory separator. An argument with no
                     ' separator makes LastIndexOf return -1, Substring throws, and the catch
                     ' reports an unsupported file and closes.
-                    pictureFolder = args(1).ToString.Substring(0, args(1).ToString.LastIndexOf(IO.Path.DirectorySeparatorChar))
-                    f.pictureFolder = args(1).ToString.Substring(0, args(1).ToString.LastIndexOf(IO.Path.DirectorySeparatorChar))
+                    pictureFolder = args(1).Substring(0, args(1).LastIndexOf(IO.Path.DirectorySeparatorChar))
+                    f.pictureFolder = args(1).Substring(0, args(1).LastIndexOf(IO.Path.DirectorySeparatorChar))
 
                     ' Top level only. The folder is enumerated twice: once into the main list and
                     ' once into the child's list.
-                    For Each filee As String In My.Computer.FileSystem.GetFiles(args(1).ToString.Substring(0, args(1).ToString.LastIndexOf(IO.Path.DirectorySeparatorChar)), FileIO.SearchOption.SearchTopLevelOnly, "*.gif")
+                    For Each filee As String In My.Computer.FileSystem.GetFiles(args(1).Substring(0, args(1).LastIndexOf(IO.Path.DirectorySeparatorChar)), FileIO.SearchOption.SearchTopLevelOnly, "*.gif")
                         pictureFileList.Add(filee)
                     Next
-                    For Each filee As String In My.Computer.FileSystem.GetFiles(args(1).ToString.Substring(0, args(1).ToString.LastIndexOf(IO.Path.DirectorySeparatorChar)), FileIO.SearchOption.SearchTopLevelOnly, "*.gif")
+                    For Each filee As String In My.Computer.FileSystem.GetFiles(args(1).Substring(0, args(1).LastIndexOf(IO.Path.DirectorySeparatorChar)), FileIO.SearchOption.SearchTopLevelOnly, "*.gif")
                         f.pictureFileList.Add(filee)
                     Next
 
@@ -161,7 +161,7 @@ Public Class frmgiftube
                     ' IndexOf returns -1 when the argument text differs from the path form
                     ' GetFiles returns.
                     f.pictureFileList.Sort()
-                    f.selection = f.pictureFileList.IndexOf(args(1).ToString)
+                    f.selection = f.pictureFileList.IndexOf(args(1))
                     f.loading = 1
                     f.Timer2.Interval = 500
                     f.Timer1.Enabled = True
@@ -755,7 +755,7 @@ Public Class frmgiftube
                         ' This first pass only enumerates, to learn whether the recursive search
                         ' throws before the current list is cleared. On failure ec = 1 keeps the
                         ' old list.
-                        For Each value In My.Computer.FileSystem.GetFiles(pictureFolder.ToString, FileIO.SearchOption.SearchAllSubDirectories, "*.gif")
+                        For Each value In My.Computer.FileSystem.GetFiles(pictureFolder, FileIO.SearchOption.SearchAllSubDirectories, "*.gif")
                         Next
                     Catch ex As Exception
                         MsgBox("The selected folder contains too many subdirectories! Please choose a different folder.", MsgBoxStyle.Exclamation, "")
@@ -1363,7 +1363,7 @@ Public Class frmgiftube
             f.rd0 = rd0
             f.pt1029384756 = pt1029384756
             f.windowcount = count
-            f.PictureBox1.ImageLocation = OpenFileDialog1.FileName.ToString
+            f.PictureBox1.ImageLocation = OpenFileDialog1.FileName
             f.pictureFolder = f.PictureBox1.ImageLocation.Substring(0, f.PictureBox1.ImageLocation.LastIndexOf(IO.Path.DirectorySeparatorChar))
             For Each filee As String In My.Computer.FileSystem.GetFiles(f.PictureBox1.ImageLocation.Substring(0, f.PictureBox1.ImageLocation.LastIndexOf(IO.Path.DirectorySeparatorChar)), FileIO.SearchOption.SearchTopLevelOnly, "*.gif")
                 f.pictureFileList.Add(filee)
@@ -1377,8 +1377,8 @@ Public Class frmgiftube
             f.pictureFileList.Sort()
             ' selection indexes the sorted list, and the caption shows it 1-based, e.g. the fifth
             ' of 12 files reads "[5/12]".
-            f.selection = f.pictureFileList.IndexOf(OpenFileDialog1.FileName.ToString)
-            f.Text = "[" & f.selection + 1 & "/" & f.pictureFileList.Count.ToString & "] ~ " & OpenFileDialog1.FileName.ToString & " ~ Window #" & f.windowcount & " ~ Zoom: " & f.zv
+            f.selection = f.pictureFileList.IndexOf(OpenFileDialog1.FileName)
+            f.Text = "[" & f.selection + 1 & "/" & f.pictureFileList.Count & "] ~ " & OpenFileDialog1.FileName & " ~ Window #" & f.windowcount & " ~ Zoom: " & f.zv
             f.loading = 1
             If cv = 1 Then
                 f.ColorBackground()

@@ -62,7 +62,7 @@ Public Class frmsavegif
             ' If the dialog returns a full path, Path.Combine keeps that path and ignores the
             ' Desktop folder.
             ' Using closes the file even when Save throws.
-            Using fs As New FileStream(System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Desktop), SaveFileDialog1.FileName.ToString), FileMode.Create)
+            Using fs As New FileStream(System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Desktop), SaveFileDialog1.FileName), FileMode.Create)
                 Save(fs)
             End Using
             filecount += 1
@@ -93,7 +93,7 @@ Public Class frmsavegif
     End Sub
 
     Public Sub Save(ByVal Stream As Stream)
-        MetadataString.Add(gifcomment.ToString)
+        MetadataString.Add(gifcomment)
         Dim ByteArray As Byte()
 
         If GifEncoder.Frames.Count <> 0 Then
@@ -175,7 +175,7 @@ Public Class frmsavegif
                             ' The delay is stored in hundredths of a second, low byte first. For
                             ' example, FrameRate 100 becomes 10, written as 0A 00 at offsets 5 and
                             ' 6.
-                            Dim Bytes As Byte() = BitConverter.GetBytes((FrameRate \ 10))
+                            Dim Bytes As Byte() = BitConverter.GetBytes(FrameRate \ 10)
 
                             ByteArray(ix + 5) = Bytes(0)
                             ByteArray(ix + 6) = Bytes(1)
