@@ -24,9 +24,9 @@ Public Class frmblank
     Private CurrentImg As Image
     Private GifCounter As Integer
     Private i0 As Integer
-    Private h1 As Integer
-    Private p1 As Integer
-    Private rn000 As Integer
+    Private holdvar As Integer
+    Private ordervar As Integer
+    Private pictureIndex As Integer
     Private frameCount As Integer
     Private LoadImage As String
     Private FrameInterval As Integer = 1
@@ -430,31 +430,31 @@ Public Class frmblank
     Public Sub NewPic()
         Try
             If pictureFileList.Count <> 0 Then
-                ' When rn000 is -1, nothing is loaded here or in either paging method, but the
-                ' title fields are still refreshed.
-                If rn000 <> -1 Then
-                    ' A nonzero h1 skips advancing and reloads rn000. p1 picks the order: 0 is
-                    ' random, 1 is forward and 2 is backward, and both directions wrap. For
-                    ' example, with p1 = 2 at index 0 of 10 files, it moves to 9.
-                    If h1 = 0 Then
+                ' When pictureIndex is -1, nothing is loaded here or in either paging method, but
+                ' the title fields are still refreshed.
+                If pictureIndex <> -1 Then
+                    ' A nonzero holdvar skips advancing and reloads pictureIndex. ordervar picks
+                    ' the order: 0 is random, 1 is forward and 2 is backward, and both directions
+                    ' wrap. For example, with ordervar = 2 at index 0 of 10 files, it moves to 9.
+                    If holdvar = 0 Then
                         l1 = -1
-                        If p1 = 0 Then
-                            rn000 = rn1.Next(0, pictureFileList.Count)
-                        ElseIf p1 = 1 Then
-                            rn000 += 1
-                            If rn000 = pictureFileList.Count Then
-                                rn000 = 0
+                        If ordervar = 0 Then
+                            pictureIndex = rn1.Next(0, pictureFileList.Count)
+                        ElseIf ordervar = 1 Then
+                            pictureIndex += 1
+                            If pictureIndex = pictureFileList.Count Then
+                                pictureIndex = 0
                             End If
-                        ElseIf p1 = 2 Then
-                            If rn000 = 0 Then
-                                rn000 = pictureFileList.Count
+                        ElseIf ordervar = 2 Then
+                            If pictureIndex = 0 Then
+                                pictureIndex = pictureFileList.Count
                             End If
-                            rn000 -= 1
+                            pictureIndex -= 1
                         End If
                     End If
                     ' IndexOf returns the first match, so with duplicate paths the selection lands
                     ' on the first copy.
-                    selection = pictureFileList.IndexOf(pictureFileList.Item(rn000))
+                    selection = pictureFileList.IndexOf(pictureFileList.Item(pictureIndex))
                     PictureBox1.Load(pictureFileList(selection))
                 End If
             End If
@@ -479,7 +479,7 @@ Public Class frmblank
                 If l1 = pictureFileList.Count Then
                     l1 = 0
                 End If
-                If rn000 <> -1 Then
+                If pictureIndex <> -1 Then
                     ' Sorting runs before the load, so l1 indexes the list in sorted order.
                     ' Windows opened by aecmdwindow share this list and see the same order.
                     pictureFileList.Sort()
@@ -506,7 +506,7 @@ Public Class frmblank
                     l1 = pictureFileList.Count
                 End If
                 l1 -= 1
-                If rn000 <> -1 Then
+                If pictureIndex <> -1 Then
                     pictureFileList.Sort()
                     PictureBox1.Load(pictureFileList(l1))
                 End If
@@ -602,29 +602,29 @@ Public Class frmblank
     Public Sub aecmdwindow()
         Try
             If pictureFileList.Count <> 0 Then
-                Dim wp314 As New frmgartavia
-                wp314.ClientSize = New Size(900, 400)
-                wp314.rd0 = frmgiftube.rd0.ToString
-                wp314.pt1029384756 = frmgiftube.pt1029384756.ToString
-                wp314.key0 = frmgiftube.key0.ToString
-                wp314.registered = CInt(frmgiftube.registered.ToString)
-                wp314.basepath = pictureFolder
-                wp314.imagelocation = filelocation
-                wp314.totalfilecount = totalfilecount
+                Dim frm As New frmgartavia
+                frm.ClientSize = New Size(900, 400)
+                frm.rd0 = frmgiftube.rd0.ToString
+                frm.pt1029384756 = frmgiftube.pt1029384756.ToString
+                frm.key0 = frmgiftube.key0.ToString
+                frm.registered = CInt(frmgiftube.registered.ToString)
+                frm.basepath = pictureFolder
+                frm.imagelocation = filelocation
+                frm.totalfilecount = totalfilecount
                 ' This passes the same list object, not a copy, so sorting in either window
                 ' reorders both.
-                wp314.pictureFileList = pictureFileList
-                wp314.selection = selectedfile
-                wp314.selectedfile = selectedfile
+                frm.pictureFileList = pictureFileList
+                frm.selection = selectedfile
+                frm.selectedfile = selectedfile
                 ' A cv of 2 (see-through) is passed as 0, so the new window starts black.
                 If cv = 1 Then
-                    wp314.cv = 1
+                    frm.cv = 1
                 Else
-                    wp314.cv = 0
+                    frm.cv = 0
                 End If
-                wp314.nw = True
-                wp314.loading = 1
-                wp314.Show()
+                frm.nw = True
+                frm.loading = 1
+                frm.Show()
             End If
         Catch
         End Try

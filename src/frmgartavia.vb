@@ -1858,16 +1858,16 @@ Public Class frmgartavia
     End Sub
 
     Public Sub replacecolors()
-        Dim f4 As New frmcolors()
-        f4.BitMaps = BitMaps
-        f4.ImageCount = ImageCount
-        f4.selection = selection
-        f4.pictureFileList = pictureFileList
-        f4.filelocation = imagelocation
+        Dim colorsdialog As New frmcolors()
+        colorsdialog.BitMaps = BitMaps
+        colorsdialog.ImageCount = ImageCount
+        colorsdialog.selection = selection
+        colorsdialog.pictureFileList = pictureFileList
+        colorsdialog.filelocation = imagelocation
         ' Modal, so BitMaps cannot be replaced while the dialog edits it. filtervar = 1 on the
         ' dialog signals that colors were changed.
-        f4.ShowDialog()
-        If f4.filtervar = 1 Then
+        colorsdialog.ShowDialog()
+        If colorsdialog.filtervar = 1 Then
             filtervar = "Replaced Colors"
         End If
         If Timer1.Enabled = False Then
@@ -2096,14 +2096,14 @@ Public Class frmgartavia
     End Sub
 
     Public Sub selectcaption()
-        Dim f7 As New frmcaption()
+        Dim captiondialog As New frmcaption()
         ' Requires at least one frame; Item(0) throws on an empty list. The caption limits come
         ' from the first frame's size.
-        f7.imgxlimit = BitMaps.Item(0).Width
-        f7.imgylimit = BitMaps.Item(0).Height
-        f7.Bitmaps = BitMaps
-        f7.ShowDialog()
-        If f7.donevar = 1 Then
+        captiondialog.imgxlimit = BitMaps.Item(0).Width
+        captiondialog.imgylimit = BitMaps.Item(0).Height
+        captiondialog.Bitmaps = BitMaps
+        captiondialog.ShowDialog()
+        If captiondialog.donevar = 1 Then
             If Timer1.Enabled = False Then
                 NextBitMapRight()
             End If

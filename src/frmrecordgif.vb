@@ -44,7 +44,7 @@ Public Class frmrecordgif
             ' Setting parameters to the GIF object.
             GIF.CaptureSize = SelectedRectangle.Size
             GIF.CaptureLocation = SelectedRectangle.Location
-            GIF.FrameRate = 100
+            GIF.FrameDelay = 100
             GIF.StartCapturing()
             Button2.Enabled = True
             Button1.Enabled = False

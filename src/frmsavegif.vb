@@ -24,20 +24,20 @@ Public Class frmsavegif
 
     Private Sub frmsavegif_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         If interval = 30 AndAlso speedvar = 0 Then
-            FrameRate = 100
+            FrameDelay = 100
         ElseIf interval = 1 AndAlso speedvar >= 1 Then
             ' For example, speedvar 3 gives 27 * 3.33 = 90, then 9 after the inner rounding, then
             ' 90.
-            FrameRate = CInt(Math.Round(Math.Round(((30 - speedvar) * (100 / 30)) / 10) * 10))
+            FrameDelay = CInt(Math.Round(Math.Round(((30 - speedvar) * (100 / 30)) / 10) * 10))
         ElseIf interval > 30 AndAlso speedvar <= 0 Then
-            FrameRate = -1 * speedvar * 100
+            FrameDelay = -1 * speedvar * 100
         Else
-            FrameRate = 100
+            FrameDelay = 100
         End If
         ' Keeps the written delay at 1 or more, since 30 or more gives 0 and values below 10 give
         ' 0 after the division by 10.
-        If FrameRate < 10 Then
-            FrameRate = 10
+        If FrameDelay < 10 Then
+            FrameDelay = 10
         End If
 
         ' Cancel returns an empty string, and Save skips empty comments.
@@ -73,7 +73,7 @@ Public Class frmsavegif
     End Sub
     Public Property Repeat As Boolean = True
     Public Property MetadataString As New List(Of String)
-    Public Property FrameRate As Integer
+    Public Property FrameDelay As Integer
     Public Sub AddFrame(ByVal Frame As Bitmap)
         'Conversion ref: http://stackoverflow.com/questions/13090917/how-to-convert-bitmap-to-bitmapsource
 
@@ -106,7 +106,7 @@ Public Class frmsavegif
 
         'Add repeat behavior
         Dim i As Integer = -1
-        Dim NetscapeFound As Integer = 0
+        Dim GraphicControlFound As Integer = 0
         ' Finds the first 00 21 F9 sequence, where a Graphic Control Extension begins. The loop
         ' stops with i on that 00 byte, and new blocks are inserted directly after it.
         Do
@@ -114,11 +114,11 @@ Public Class frmsavegif
             If ByteArray(i) = &H0 Then
                 If ByteArray(i + 1) = &H21 Then
                     If ByteArray(i + 2) = &HF9 Then
-                        NetscapeFound = 1
+                        GraphicControlFound = 1
                     End If
                 End If
             End If
-        Loop Until NetscapeFound <> 0
+        Loop Until GraphicControlFound <> 0
 
         If Repeat = True Then
             Dim RepeatedByteArray((ByteArray.Length - 1) + 19) As Byte
@@ -166,16 +166,16 @@ Public Class frmsavegif
             Next
         End If
 
-        'Set framerate
+        'Set frame delay
         For ix As Integer = 0 To ByteArray.Count - 1
             If ByteArray(ix) = &H0 Then
                 If ByteArray(ix + 1) = &H21 Then
                     If ByteArray(ix + 2) = &HF9 Then
                         If ByteArray(ix + 3) = &H4 Then
                             ' The delay is stored in hundredths of a second, low byte first. For
-                            ' example, FrameRate 100 becomes 10, written as 0A 00 at offsets 5 and
+                            ' example, FrameDelay 100 becomes 10, written as 0A 00 at offsets 5 and
                             ' 6.
-                            Dim Bytes As Byte() = BitConverter.GetBytes(FrameRate \ 10)
+                            Dim Bytes As Byte() = BitConverter.GetBytes(FrameDelay \ 10)
 
                             ByteArray(ix + 5) = Bytes(0)
                             ByteArray(ix + 6) = Bytes(1)

@@ -19,10 +19,9 @@ Friend Class gifFromScreen
     Public Property CaptureCursor As Boolean = False
     Public Property Repeat As Boolean = True
     ''' <summary>
-    ''' This is milliseconds between frames, not frames per second, so 200 gives about 5 frames per
-    ''' second.
+    ''' Milliseconds between frames, so 200 gives about 5 frames per second.
     ''' </summary>
-    Public Property FrameRate As Integer = 200
+    Public Property FrameDelay As Integer = 200
     Public Property MetadataComment As New List(Of String)
 
     Public ReadOnly Property BufferCount As Integer
@@ -43,9 +42,9 @@ Friend Class gifFromScreen
 
     Public Sub StartCapturing()
 
-        ' The interval is read only at start, so changing FrameRate mid-capture has no effect
+        ' The interval is read only at start, so changing FrameDelay mid-capture has no effect
         ' until the next start.
-        CaptureTimer.Interval = FrameRate
+        CaptureTimer.Interval = FrameDelay
         CaptureTimer.Start()
 
     End Sub
@@ -80,7 +79,7 @@ Friend Class gifFromScreen
             AnimGenerator.AddFrame(bmp)
         Next
 
-        AnimGenerator.FrameRate = Me.FrameRate
+        AnimGenerator.FrameDelay = Me.FrameDelay
         AnimGenerator.MetadataString = Me.MetadataComment
         AnimGenerator.Repeat = Me.Repeat
 

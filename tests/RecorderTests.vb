@@ -6,7 +6,7 @@ Public Class RecorderTests
 
     <Fact>
     Public Sub CaptureBuffersFramesOfTheCaptureSizeAndClearBufferEmptiesIt()
-        Using gif As New gifFromScreen With {.CaptureLocation = New Point(10, 20), .CaptureSize = New Size(40, 30), .FrameRate = 50}
+        Using gif As New gifFromScreen With {.CaptureLocation = New Point(10, 20), .CaptureSize = New Size(40, 30), .FrameDelay = 50}
             gif.StartCapturing()
             Pump(400)
             gif.StopCapturing()
