@@ -27,6 +27,9 @@ Public Class RecorderTests
     Public Sub StopKeepsAnEarlierRecordingAndTakesTheNextNumber()
         Dim earlier As String = Path.Combine(Desktop(), "recording1.gif")
         File.WriteAllText(earlier, "earlier")
+        ' Under Mono, once frmsavegif has failed to load, My.Forms, which holds a field of that
+        ' type, fails too; loading it first keeps the tests that run after this one working.
+        Dim forms As Object = TelmeVo.My.MyProject.Forms
         Using rec As New frmrecordgif
             Record.Exception(Sub() GetType(frmrecordgif).GetMethod("Button2_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(rec, {rec, EventArgs.Empty}))
             Assert.Equal(2, rec.filecount)
